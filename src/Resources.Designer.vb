@@ -1,5 +1,7 @@
 Imports System
 
+Namespace My.Resources
+
 '''<summary>
 '''  A strongly-typed resource class, for looking up localized strings, etc.
 '''</summary>
@@ -113,3 +115,4 @@ Friend Class Resources
         End Get
     End Property
 End Class
+End Namespace
