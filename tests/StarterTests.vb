@@ -17,8 +17,7 @@ Public Class StarterTests
             Assert.Contains("Prüfe für neue Versionen", window.Log)
             Assert.Contains("Aktuelles Verzeichnis: " & window.Folder, window.Log)
             Assert.Contains("IntraSell Update abgeschlossen.", window.Log)
-            Assert.True(WaitFor(Function() Started(window.Folder) <> ""))
-            Assert.Equal("IntraSell_Net.exe gestartet in " & window.Folder & vbLf, Started(window.Folder))
+            window.AssertStarted("IntraSell_Net.exe")
         End Using
     End Sub
 
@@ -47,8 +46,7 @@ Public Class StarterTests
             Assert.Contains("Es fehlen Dateien. Kann IntraSell nicht starten.", window.Log)
             IO.File.Copy(Path.Combine(Served, "MySql.Data.dll"), "MySql.Data.dll")
             window.Form.ButtonStartIS.PerformClick()
-            Assert.True(WaitFor(Function() Started(window.Folder) <> ""))
-            Assert.Equal("IntraSell_Net.exe gestartet in " & window.Folder & vbLf, Started(window.Folder))
+            window.AssertStarted("IntraSell_Net.exe")
             Assert.Equal(100, window.Form.ProgressBarDownload.Value)
             Assert.False(window.Form.TimerProgress.Enabled)
             Assert.Contains("TargetPath=" & Application.StartupPath & "\IntraSell_Net.exe", Shortcut("IntraSell"))
@@ -73,8 +71,7 @@ Public Class StarterTests
     Public Sub RemoteSupportButton_StartsRemoteControl()
         Using window As New StarterWindow("IntraSell_Net.exe")
             window.Form.ButtonRemoteSupport.PerformClick()
-            Assert.True(WaitFor(Function() Started(window.Folder) <> ""))
-            Assert.Equal("IntraSell_RemoteControl.exe gestartet in " & window.Folder & vbLf, Started(window.Folder))
+            window.AssertStarted("IntraSell_RemoteControl.exe")
         End Using
     End Sub
 
@@ -82,8 +79,7 @@ Public Class StarterTests
     Public Sub OnlineOrdersMenu_StartsVIPSync()
         Using window As New StarterWindow("IntraSell_Net.exe")
             window.Form.IntraSellFürOnlineOrdersEinrichtenToolStripMenuItem.PerformClick()
-            Assert.True(WaitFor(Function() Started(window.Folder) <> ""))
-            Assert.Equal("VIPSync.exe gestartet in " & window.Folder & vbLf, Started(window.Folder))
+            window.AssertStarted("VIPSync.exe")
         End Using
     End Sub
 
