@@ -36,8 +36,7 @@ Public Class UpdateTests
 
     <Fact>
     Public Sub SameVersion_DownloadsNothingAndIsReady()
-        Dim folder As String = InstallFolder()
-        IO.File.Delete("MySql.Data.dll")
+        InstallFolder("MySql.Data.dll")
         ClassUpdateInBackground.CheckUpdates()
         Assert.True(WaitFor(Function() Ready = 1), String.Join(vbLf, Log))
         Assert.False(IO.File.Exists("MySql.Data.dll"))
