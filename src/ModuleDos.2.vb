@@ -11,8 +11,9 @@ Module ModuleDos
                 ' True also removes read-only files and subfolders.
                 fso.DeleteFolder(FullPath, True)
                 KillFolder = (Err.Number = 0 And fso.FolderExists(FullPath) = False)
+            Else
+                KillFolder = True
             End If
-            KillFolder = True
         Catch ex As Exception
             KillFolder = False
         End Try

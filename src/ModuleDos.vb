@@ -9,9 +9,10 @@ Module ModuleDos
                 ' True also deletes read-only files.
                 oFS.DeleteFolder(FullPath, True)
                 KillFolder = (Err.Number = 0) And (oFS.FolderExists(FullPath) = False)
+            Else
+                ' A folder that was already absent counts as success; any exception returns False.
+                KillFolder = True
             End If
-            ' A folder that was already absent counts as success; any exception returns False.
-            KillFolder = True
         Catch
             KillFolder = False
         End Try
