@@ -51,7 +51,7 @@ Partial Public Class Starter
             Dim uripath As Uri = New Uri(strExeFilePath)
             ' Replace is case-sensitive and only strips the file name when the exe is named
             ' exactly IntraSell_Net_Starter.exe.
-            Dim ExeFilePath As String = IO.Path.GetFullPath(uripath.AbsolutePath).Replace("\IntraSell_Net_Starter.exe", "")
+            Dim ExeFilePath As String = IO.Path.GetFullPath(uripath.LocalPath).Replace("\IntraSell_Net_Starter.exe", "")
             IO.Directory.SetCurrentDirectory(ExeFilePath)
             TempDir = Environment.CurrentDirectory
             ModuleLog.WriteStarterLog("Neues Aktuelles Verzeichnis: " & TempDir)

@@ -67,7 +67,7 @@ Public Class Starter
         ' path.
         If strCurrentDir.ToLower.Contains("windows") Then
             Dim codeBase As String = System.Reflection.Assembly.GetExecutingAssembly().CodeBase
-            Dim exePath As String = IO.Path.GetFullPath((New Uri(codeBase)).AbsolutePath)
+            Dim exePath As String = IO.Path.GetFullPath((New Uri(codeBase)).LocalPath)
             ' Strips the file name to leave the folder, e.g.
             ' "C:\IntraSell.Net\IntraSell_Net_Starter.exe" becomes "C:\IntraSell.Net". The match
             ' is case-sensitive.
