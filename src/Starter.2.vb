@@ -94,7 +94,7 @@ Partial Public Class Starter
 
                     Using Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(ResourceName)
                         If Stream Is Nothing Then Return Nothing
-                        Dim AssemblyData = New Byte(Stream.Length) {}
+                        Dim AssemblyData = New Byte(Stream.Length - 1) {}
                         Stream.Read(AssemblyData, 0, AssemblyData.Length)
                         Return Reflection.Assembly.Load(AssemblyData)
                     End Using

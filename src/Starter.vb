@@ -121,7 +121,7 @@ Public Class Starter
                                                                     Dim resourceName As String = "IntraSell_Net_Starter." + New System.Reflection.AssemblyName(args.Name).Name + ".dll"
                                                                     Using stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(resourceName)
                                                                         If stream Is Nothing Then Return Nothing
-                                                                        Dim bin As Byte() = New Byte(CInt(stream.Length)) {}
+                                                                        Dim bin As Byte() = New Byte(CInt(stream.Length) - 1) {}
                                                                         stream.Read(bin, 0, bin.Length)
                                                                         Return System.Reflection.Assembly.Load(bin)
                                                                     End Using
