@@ -90,7 +90,7 @@ Public Class Starter
                 IO.Directory.CreateDirectory(InstallationsVerzeichnis)
             End If
             ' Kopiere starter ins Instalationsverzeichnis  und starte
-            Dim strDest As String = "c:\IntraSell.Net\IntraSell_Net_Starter.exe"
+            Dim strDest As String = InstallationsVerzeichnis & "\IntraSell_Net_Starter.exe"
             ' File.Copy without overwrite throws if the target exists, so the old copy is removed
             ' first. A failed delete is ignored, and the copy then throws into the caller's
             ' handler.
