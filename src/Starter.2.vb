@@ -42,19 +42,19 @@ Partial Public Class Starter
     End Sub
 
     Private Sub FixCurrentDirectory()
-        Dim TempDir As String = Environment.CurrentDirectory
-        ModuleLog.WriteStarterLog("Aktuelles Verzeichnis: " & TempDir)
+        Dim strCurrentDir As String = Environment.CurrentDirectory
+        ModuleLog.WriteStarterLog("Aktuelles Verzeichnis: " & strCurrentDir)
         ' Relative names like IntraSell_Net.exe resolve against the current directory, so a
         ' directory under a Windows folder is swapped for the exe's own folder.
-        If TempDir.ToLower.Contains("windows") Then
+        If strCurrentDir.ToLower.Contains("windows") Then
             Dim strExeFilePath As String = System.Reflection.Assembly.GetExecutingAssembly().CodeBase
             Dim uripath As Uri = New Uri(strExeFilePath)
             ' Replace is case-sensitive and only strips the file name when the exe is named
             ' exactly IntraSell_Net_Starter.exe.
-            Dim ExeFilePath As String = IO.Path.GetFullPath(uripath.LocalPath).Replace("\IntraSell_Net_Starter.exe", "")
-            IO.Directory.SetCurrentDirectory(ExeFilePath)
-            TempDir = Environment.CurrentDirectory
-            ModuleLog.WriteStarterLog("Neues Aktuelles Verzeichnis: " & TempDir)
+            Dim strNewCurDir As String = IO.Path.GetFullPath(uripath.LocalPath).Replace("\IntraSell_Net_Starter.exe", "")
+            IO.Directory.SetCurrentDirectory(strNewCurDir)
+            strCurrentDir = Environment.CurrentDirectory
+            ModuleLog.WriteStarterLog("Neues Aktuelles Verzeichnis: " & strCurrentDir)
         End If
     End Sub
 
